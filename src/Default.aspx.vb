@@ -317,7 +317,7 @@ Partial Class PharmacyStore_Default
                 _genFn.RunScript(Me, "$('.ClosePo').addClass('SummaryActive');")
             ElseIf radExpiredPo.Checked = True Then
                 srt = srt + " POC_CLOSE='Y' and POC_CLOSTYPE ='A'  "
-                _genFn.RunScript(Me, "$('.ClosePo').addClass('SummaryActive');")
+                _genFn.RunScript(Me, "$('.ExpiredPo').addClass('SummaryActive');")
             ElseIf radTobeApprove.Checked = True Then
                 srt = srt + " POC_CANCEL='N' and POC_CLOSE='N' AND POC_REJECTED='N' and  PO_APPR_USR is null "
                 _genFn.RunScript(Me, "$('.ToBeApprove').addClass('SummaryActive');")
@@ -347,7 +347,7 @@ Partial Class PharmacyStore_Default
             rptPurchaseList.DataBind()
             divApprovedPO.InnerText = dt.Select("POC_CANCEL='N' and POC_CLOSE='N' AND POC_REJECTED='N' and  PO_APPR_USR <> ''").Count
             DivToBeApprove.InnerText = dt.Select("POC_CANCEL='N' and POC_CLOSE='N' AND POC_REJECTED='N' and  PO_APPR_USR is null").Count
-            DivRejectedPo.InnerText = dt.Select("POC_CANCEL='Y' and POC_CLOSE='N' AND POC_REJECTED='Y' and  PO_APPR_USR <> ''").Count
+            DivRejectedPo.InnerText = dt.Select("POC_CANCEL='N' and POC_CLOSE='N' AND POC_REJECTED='Y' and  PO_APPR_USR <> ''").Count
             DivCancelledPO.InnerText = dt.Select("POC_CANCEL='Y'AND POC_REJECTED='N'").Count
             DivClosedPo.InnerText = dt.Select("POC_CLOSE='Y'  and (POC_CLOSTYPE IS NULL OR POC_CLOSTYPE <> 'A') ").Count
             DivExpiredPo.InnerText = dt.Select("POC_CLOSE='Y'  and POC_CLOSTYPE ='A' ").Count

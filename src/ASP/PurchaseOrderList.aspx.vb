@@ -12,6 +12,7 @@ Namespace ASP
     ''' </summary>
     Public Class pharmacystore_purchaseorderlist_aspx
         Inherits Global.PharmacyStore_Default
+        Implements System.Web.SessionState.IRequiresSessionState
 
         Private Shared __initialized As Boolean
         Private Shared __stringResource As Object
@@ -551,7 +552,7 @@ Namespace ASP
             ' it comes from an indent (IN_NO not DBNull) and hdnRightsIndentPO is not "Y".
             ' hdnRightsIndentPO must be set before the repeater is data-bound.
             target.SetDataBoundString(0, System.Convert.ToString(IIf(Container.DataItem("POC_CLOSE") = "Y" Or Container.DataItem("POC_CANCEL") = "Y" Or (Not hdnRightsIndentPO.Value = "Y" And Not IsDBNull(Container.DataItem("IN_NO"))), "../img/view.png", "../img/Edit.png"), CultureInfo.CurrentCulture))
-            target.SetDataBoundString(1, System.Convert.ToString(IIf(Container.DataItem("POC_CLOSE") = "Y" Or Container.DataItem("POC_CANCEL") = "Y" Or (hdnRightsIndentPO.Value = "Y" And Not IsDBNull(Container.DataItem("IN_NO"))), "Click here to view PO", "Click here to edit PO"), CultureInfo.CurrentCulture))
+            target.SetDataBoundString(1, System.Convert.ToString(IIf(Container.DataItem("POC_CLOSE") = "Y" Or Container.DataItem("POC_CANCEL") = "Y" Or (Not hdnRightsIndentPO.Value = "Y" And Not IsDBNull(Container.DataItem("IN_NO"))), "Click here to view PO", "Click here to edit PO"), CultureInfo.CurrentCulture))
             target.SetDataBoundString(2, System.Convert.ToString(Container.DataItem("POC_CLOSE"), CultureInfo.CurrentCulture))
             target.SetDataBoundString(3, System.Convert.ToString(Container.DataItem("poc_slno"), CultureInfo.CurrentCulture))
             ' The status arguments are fixed to 'N' and ChrW(0) here, so only the approver and the
