@@ -416,15 +416,21 @@ Partial Class PharmacyStore_Default
             Dim result As Boolean = purchaseBLL.UpdateMailData(hidPoSlno.Value, hidMailBody.Value)
             If result Then
                 _genFn.RunScript(Me, "MailSend();", True)
+            Else
+                _genFn.RunScript(Me, "ShowError('Error','Failed to save the mail');")
             End If
         Catch ex As Exception
             _genFn.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFn.RunScript(Me, "ShowError('Error','Failed to save the mail');")
         End Try
     End Sub
 
     <WebMethod()>
     Public Shared Function GetMailBody(poSlno As String) As String
         Try
+            If IsNothing(HttpContext.Current.Session("UserCode")) Then
+                Return ""
+            End If
             Dim purchaseBLL As New PharmacyStoreBLL()
             Dim mailBody As String = ""
             Dim dt As DataTable = purchaseBLL.GetMailData(poSlno)

@@ -24,7 +24,7 @@ Public Class OrderActionTests
     End Sub
 
     <Fact>
-    Public Sub J7_SendSavesTheMailBodyThatGetMailBodyReturnsAndTheRowShowsItSent()
+    Public Sub J7_SendSavesTheMailBodyThatGetMailBodyReturnsToASignedInUserAndTheRowShowsItSent()
         Dim page = PageClient.SignedIn("ANITA")
         page.Search(DateTime.Today.AddDays(-1), DateTime.Today)
         Assert.Equal("", page.CallMethod("GetMailBody", "{""poSlno"":""9""}"))
@@ -32,6 +32,7 @@ Public Class OrderActionTests
                       PageClient.Content & "hidMailBody", "Kindly deliver the items.")
         Assert.Contains("MailSend();", page.Html)
         Assert.Equal("Kindly deliver the items.", page.CallMethod("GetMailBody", "{""poSlno"":""9""}"))
+        Assert.Equal("", New PageClient().CallMethod("GetMailBody", "{""poSlno"":""9""}"))
         page.Search(DateTime.Today.AddDays(-1), DateTime.Today)
         Dim row As String = page.Row("PO/SC1/0009")
         Assert.True(PageClient.Shown(row, "Email_Send.png"))
