@@ -12,7 +12,6 @@ Imports System.Web.HttpContext
 Imports Cylaza.Mediware.CAS.Core
 Imports Cylaza.Mediware.CAS.Domain
 Imports Cylaza.Mediware.CAS.SqlDataLayer
-Imports Cylaza.Mediware.PdfGenerator
 
 Partial Class PharmacyStore_Default
     Inherits System.Web.UI.Page
@@ -25,13 +24,12 @@ Partial Class PharmacyStore_Default
         If Not Page.IsPostBack Then
             _genFn.RunScript(Me, "$('#divLeftMenu').hide();", True)
             txtToDate.Value = DateTime.Now().ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
-            txtFrmDate.Value = DateTime.Now.AddMonths(0).ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
+            txtFrmDate.Value = DateTime.Now.ToString("dd/MM/yyyy", CultureInfo.InvariantCulture)
 
             hidApprrequired.Value = objBLL.ConfirmApprovalRequired(Session("StoreCounter"))
             LoadRights()
             FillRepeater()
-            Dim cancelparam As String = ""
-            cancelparam = objBLL.GetCancelRemarkParameter(Session("HoCode"))
+            Dim cancelparam As String = objBLL.GetCancelRemarkParameter(Session("HoCode"))
             hidCancelParam.Value = cancelparam
             If cancelparam = "Y" Then
                 ddlCancelreason.Visible = True
@@ -46,9 +44,7 @@ Partial Class PharmacyStore_Default
 
     Private Sub FillCancelReason()
         Try
-            Dim dtCancelReason As New DataTable
-
-            dtCancelReason = objBLL.GetCancelReasonMaster("S"c)
+            Dim dtCancelReason As DataTable = objBLL.GetCancelReasonMaster("S"c)
             If Not IsNothing(dtCancelReason) And dtCancelReason.Rows.Count > 0 Then
                 ddlCancelreason.DataSource = dtCancelReason
                 ddlCancelreason.DataValueField = "RS_CODE"
@@ -61,19 +57,13 @@ Partial Class PharmacyStore_Default
         Catch ex As Exception
             _genFn.AddToLogFile("Method : " & GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
             _genFn.RunScript(Me, "ShowError('Error','Something Wrong Happens ');", True)
-        Finally
-
         End Try
     End Sub
 
     Private Sub LoadRights()
 
         Dim objMenuBLL As New MenuBLL
-        Dim dt As New DataTable
-        Dim objParam As LABParameterSettingDTO
-        Dim str As New System.Text.StringBuilder
-        Dim strNot As String = ""
-        dt = objMenuBLL.GetUserMenuData(Session("HoCode"), Session("UserCode"), Session("UserName"), "PS", "S", "")
+        Dim dt As DataTable = objMenuBLL.GetUserMenuData(Session("HoCode"), Session("UserCode"), Session("UserName"), "PS", "S", "")
         ViewState("Rights") = dt
         If CType(ViewState("Rights"), DataTable).Select("CMENU_UNIQUEID='ALLOW_EDIT_INDENT_PO'").Count > 0 Then
             hdnRightsIndentPO.Value = "Y"
@@ -85,17 +75,14 @@ Partial Class PharmacyStore_Default
         End If
 
         EditDelRights()
-        objParam = New LABParameterSettingDTO
         _genFn.CheckSession()
 
     End Sub
 
     Protected Function CheckRight(ByVal Type As String, ByVal data As Object, Optional ByVal Cancel As Char = "N"c, Optional ByVal Close As Char = "N"c, Optional ByVal expiry As Object = "", Optional ByVal Rejected As Char = Chr(0), Optional ByVal nApprovedCount As Integer = 0) As String
 
-        Dim dt As New DataTable
+        Dim dt As DataTable = ViewState("Rights")
         Dim sClass As String
-        dt = ViewState("Rights")
-        Dim navAC, navPC, navAV, navAE, navAA, navREJ, navRJ As String
         If dt.Rows.Count > 0 Then
 
             Select Case Type
@@ -137,7 +124,6 @@ Partial Class PharmacyStore_Default
 
 
                 Case "AV"
-                    navAV = Rejected
                     If IsDBNull(data) And nApprovedCount = 0 Then
                         sClass = "style='float: left; z-index: 10;display:none'"
                     ElseIf Cancel = "Y" Then
@@ -151,8 +137,6 @@ Partial Class PharmacyStore_Default
                     End If
 
                 Case "RJ"
-                    navRJ = Rejected
-
                     If IsDBNull(data) Then
                         sClass = "style='float: left; z-index: 10;display:none'"
                     ElseIf Cancel = "Y" And Rejected = "N" Then
@@ -222,8 +206,6 @@ Partial Class PharmacyStore_Default
         Dim _StrReturn As String
         Dim cancelstatus As Boolean
         Try
-            Dim objBLL As New PharmacyStoreBLL
-
             If IsNothing(HttpContext.Current.Session("UserCode")) Then
                 Return "E"
             End If
@@ -236,8 +218,6 @@ Partial Class PharmacyStore_Default
 
         Catch ex As Exception
             _StrReturn = "F"
-
-        Finally
         End Try
         Return _StrReturn
     End Function
@@ -251,8 +231,7 @@ Partial Class PharmacyStore_Default
                 Return "E"
             End If
 
-            Dim cancelstatus As Boolean
-            cancelstatus = objBLL.CancelPurchaseOrder(POSlno, POno, POname, POtype, POamt, POexp, POdate, HttpContext.Current.Session("UserCode"), Reason)
+            Dim cancelstatus As Boolean = objBLL.CancelPurchaseOrder(POSlno, POno, POname, POtype, POamt, POexp, POdate, HttpContext.Current.Session("UserCode"), Reason)
 
             If cancelstatus Then
                 _StrReturn = "S"
@@ -262,8 +241,6 @@ Partial Class PharmacyStore_Default
 
         Catch ex As Exception
             _StrReturn = "F"
-
-        Finally
         End Try
         Return _StrReturn
     End Function
@@ -279,15 +256,12 @@ Partial Class PharmacyStore_Default
     End Function
 
     Protected Function RoundAmount(ByVal Input As Object) As String
-        Dim currency As Integer = 2
-        currency = objBLL.GetHospitalParam()
-        Dim value As String = FormatNumber(CDbl(Input), currency)
-        Return value
+        Return FormatNumber(CDbl(Input), objBLL.GetHospitalParam())
     End Function
 
     Private Sub FillRepeater()
         Try
-            Dim dt As New DataTable
+            Dim dt As DataTable
             Dim selectedFromDate, selectedToDate As DateTime
             If _genFn.ConvertToDate(txtFrmDate.Value.Trim, selectedFromDate, "dd/MM/yyyy") = False Then
                 txtFrmDate.Focus()
@@ -357,8 +331,6 @@ Partial Class PharmacyStore_Default
             Else
                 hdnPrintAfterApproval.Value = "N"
             End If
-
-            Return
         Catch ex As Exception
             _genFn.AddToLogFile("Method : " & GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex)
             _genFn.RunScript(Me, "ShowError('Error','Failed to load List ');")
@@ -384,18 +356,13 @@ Partial Class PharmacyStore_Default
                 DirectCast(e.Item.FindControl("tdPrint"), HtmlTableCell).Visible = False
             Else
                 DirectCast(e.Item.FindControl("tdPrint"), HtmlTableCell).Visible = True
-                DirectCast(e.Item.FindControl("tdPrint"), HtmlTableCell).Visible = True
             End If
         End If
 
     End Sub
     Private Sub EditDelRights()
-        Dim objMenuBLL As New MenuBLL
-        Dim dt As New DataTable
-        Dim str As New System.Text.StringBuilder
-        Dim objCore As New UserRightsDto
         Dim objBLL As New UserProfileDAL
-        objCore = objBLL.GetUserRightsByUniqueid(Session("UserCode"), "PS", "PURCHASEORDER", Session("HoCode"))
+        Dim objCore As UserRightsDto = objBLL.GetUserRightsByUniqueid(Session("UserCode"), "PS", "PURCHASEORDER", Session("HoCode"))
         If objCore.Add = True Then
             btnNew.Visible = True
         Else
@@ -405,7 +372,6 @@ Partial Class PharmacyStore_Default
 
     Protected Sub btnSaveMailData_ServerClick(sender As Object, e As EventArgs) Handles btnSaveMailData.ServerClick
         Try
-            Dim pdfGenerator As New PDFGenerator()
             Dim purchaseBLL As New PharmacyStoreBLL()
             Dim criteria As New Criteria()
             Dim multihospitalBLL As New MultiHospitalBLL
@@ -420,7 +386,7 @@ Partial Class PharmacyStore_Default
                 _genFn.RunScript(Me, "ShowError('Error','Failed to save the mail');")
             End If
         Catch ex As Exception
-            _genFn.AddToLogFile("Method : " & System.Reflection.MethodBase.GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
+            _genFn.AddToLogFile("Method : " & GetCurrentMethod().Name & " , Exception: " & ex.Message & " Exception Path : " & HttpContext.Current.Request.RawUrl, ex, "", "")
             _genFn.RunScript(Me, "ShowError('Error','Failed to save the mail');")
         End Try
     End Sub
