@@ -82,7 +82,7 @@ Partial Class PharmacyStore_Default
     Protected Function CheckRight(ByVal Type As String, ByVal data As Object, Optional ByVal Cancel As Char = "N"c, Optional ByVal Close As Char = "N"c, Optional ByVal expiry As Object = "", Optional ByVal Rejected As Char = Chr(0), Optional ByVal nApprovedCount As Integer = 0) As String
 
         Dim dt As DataTable = ViewState("Rights")
-        Dim sClass As String
+        Dim sStyle As String
         If dt.Rows.Count > 0 Then
 
             Select Case Type
@@ -90,81 +90,81 @@ Partial Class PharmacyStore_Default
                 Case "AC"
                     If IsDBNull(data) Then
                         If Cancel = "Y" Then
-                            sClass = "style='float: left; z-index:10;display:none;'"
+                            sStyle = "style='float: left; z-index:10;display:none;'"
 
                         ElseIf Close = "Y" Then
-                            sClass = "style='float: left; z-index: 10;display:none;'"
+                            sStyle = "style='float: left; z-index: 10;display:none;'"
                         ElseIf Rejected = "Y" Then
-                            sClass = "style='float: left; z-index: 10;display:none;'"
+                            sStyle = "style='float: left; z-index: 10;display:none;'"
                         ElseIf IsDBNull(expiry) Then
-                            sClass = "style='float: left; z-index: 10;cursor: pointer; '"
+                            sStyle = "style='float: left; z-index: 10;cursor: pointer; '"
 
                         ElseIf expiry.Trim = "Expired" Then
-                            sClass = "style='float: left; z-index: 10;display:none;'"
+                            sStyle = "style='float: left; z-index: 10;display:none;'"
                         Else
-                            sClass = "style='float: left; z-index: 10;cursor: pointer; '"
+                            sStyle = "style='float: left; z-index: 10;cursor: pointer; '"
 
                         End If
                     Else
-                        sClass = "style='float: left; z-index: 10;display:none;'"
+                        sStyle = "style='float: left; z-index: 10;display:none;'"
                     End If
 
                 Case "PC"
                     If Cancel = "Y" Then
-                        sClass = "style='float: left; z-index: 10;display:none;'"
+                        sStyle = "style='float: left; z-index: 10;display:none;'"
                     ElseIf Close = "Y" Then
-                        sClass = "style='float: left; z-index: 10;display:none;'"
+                        sStyle = "style='float: left; z-index: 10;display:none;'"
                     ElseIf IsDBNull(expiry) Then
-                        sClass = "style='float: left; z-index: 10;cursor: pointer; '"
+                        sStyle = "style='float: left; z-index: 10;cursor: pointer; '"
                     ElseIf expiry.Trim = "Expired" Then
-                        sClass = "style='float: left; z-index: 10;display:none;'"
+                        sStyle = "style='float: left; z-index: 10;display:none;'"
                     Else
-                        sClass = "style='float: left; z-index: 10;cursor: pointer; '"
+                        sStyle = "style='float: left; z-index: 10;cursor: pointer; '"
                     End If
 
 
                 Case "AV"
                     If IsDBNull(data) And nApprovedCount = 0 Then
-                        sClass = "style='float: left; z-index: 10;display:none'"
+                        sStyle = "style='float: left; z-index: 10;display:none'"
                     ElseIf Cancel = "Y" Then
-                        sClass = "style='float: left; z-index: 10;display:none;'"
+                        sStyle = "style='float: left; z-index: 10;display:none;'"
                     ElseIf Close = "Y" Then
-                        sClass = "style='float: left; z-index: 10;display:none;'"
+                        sStyle = "style='float: left; z-index: 10;display:none;'"
                     ElseIf Rejected = "Y" Then
-                        sClass = "style='float: left; z-index: 10;display:none;'"
+                        sStyle = "style='float: left; z-index: 10;display:none;'"
                     Else
-                        sClass = "style='float: left; z-index: 10;cursor: pointer;width: 18px; '"
+                        sStyle = "style='float: left; z-index: 10;cursor: pointer;width: 18px; '"
                     End If
 
                 Case "RJ"
                     If IsDBNull(data) Then
-                        sClass = "style='float: left; z-index: 10;display:none'"
+                        sStyle = "style='float: left; z-index: 10;display:none'"
                     ElseIf Cancel = "Y" And Rejected = "N" Then
-                        sClass = "style='float: left; z-index: 10;display:none;'"
+                        sStyle = "style='float: left; z-index: 10;display:none;'"
                     ElseIf Close = "Y" Then
-                        sClass = "style='float: left; z-index: 10;display:none;'"
+                        sStyle = "style='float: left; z-index: 10;display:none;'"
                     ElseIf Rejected = "Y" Then
-                        sClass = "style='float: left; z-index: 10;cursor: pointer;width: 35%; '"
+                        sStyle = "style='float: left; z-index: 10;cursor: pointer;width: 35%; '"
                     Else
-                        sClass = "style='float: left; z-index: 10;display:none;'"
+                        sStyle = "style='float: left; z-index: 10;display:none;'"
                     End If
 
 
                 Case "AE"
                     If IsDBNull(data) And nApprovedCount = 0 Then
-                        sClass = "style='padding: 0px;margin-top: 1px;margin-bottom: 1px; margin-right: 6px;'"
+                        sStyle = "style='padding: 0px;margin-top: 1px;margin-bottom: 1px; margin-right: 6px;'"
                     Else
-                        sClass = "style='padding: 0px;margin-top: 1px;margin-bottom: 1px; margin-right: 6px;display:none;'"
+                        sStyle = "style='padding: 0px;margin-top: 1px;margin-bottom: 1px; margin-right: 6px;display:none;'"
                     End If
 
 
                 Case "AA"
                     If IsDBNull(data) Then
-                        sClass = "style='padding: 0px;margin-top: 1px;margin-bottom: 1px; margin-right: 6px;display:none;'"
+                        sStyle = "style='padding: 0px;margin-top: 1px;margin-bottom: 1px; margin-right: 6px;display:none;'"
                     ElseIf data = "N" Then
-                        sClass = "style='padding: 2px;margin-top: 1px;margin-bottom: 1px; margin-right: 6px;'"
+                        sStyle = "style='padding: 2px;margin-top: 1px;margin-bottom: 1px; margin-right: 6px;'"
                     Else
-                        sClass = "style='padding: 0px;margin-top: 1px;margin-bottom: 1px; margin-right: 6px;'"
+                        sStyle = "style='padding: 0px;margin-top: 1px;margin-bottom: 1px; margin-right: 6px;'"
                     End If
 
 
@@ -172,33 +172,33 @@ Partial Class PharmacyStore_Default
         Else
             Select Case Type
                 Case "PC"
-                    sClass = "style='float: left; z-index: 10;display:none;'"
+                    sStyle = "style='float: left; z-index: 10;display:none;'"
                 Case "AC"
-                    sClass = "style='float: left; z-index: 10;display:none;'"
+                    sStyle = "style='float: left; z-index: 10;display:none;'"
                 Case "AV"
-                    sClass = "style='float: left; z-index:10;display:none'"
+                    sStyle = "style='float: left; z-index:10;display:none'"
                 Case "AE"
-                    sClass = "style='padding: 0px;margin-top: 1px;margin-bottom: 1px; margin-right: 6px;display:none;'"
+                    sStyle = "style='padding: 0px;margin-top: 1px;margin-bottom: 1px; margin-right: 6px;display:none;'"
                 Case "AA"
-                    sClass = "style='padding: 0px;margin-top: 1px;margin-bottom: 1px; margin-right: 6px;display:none;'"
+                    sStyle = "style='padding: 0px;margin-top: 1px;margin-bottom: 1px; margin-right: 6px;display:none;'"
                 Case "RJ"
-                    sClass = "style='float: left; z-index:10;display:none'"
+                    sStyle = "style='float: left; z-index:10;display:none'"
 
             End Select
         End If
-        Return sClass
+        Return sStyle
     End Function
 
     Protected Function checkDisplay(ByVal UsCode As Object, ByVal Cancel As String, ByVal Close As String) As String
-        Dim sClass As String = "style='float: left; z-index: 150;cursor: pointer;'"
+        Dim sStyle As String = "style='float: left; z-index: 150;cursor: pointer;'"
         If Not IsDBNull(UsCode) Then
-            sClass = "style='float: left; z-index: 150;cursor: pointer;display:none;'"
+            sStyle = "style='float: left; z-index: 150;cursor: pointer;display:none;'"
         ElseIf Cancel = "Y" Then
-            sClass = "style='float: left; z-index: 150;cursor: pointer;display:none;'"
+            sStyle = "style='float: left; z-index: 150;cursor: pointer;display:none;'"
         ElseIf Close = "Y" Then
-            sClass = "style='float: left; z-index: 150;cursor: pointer;display:none;'"
+            sStyle = "style='float: left; z-index: 150;cursor: pointer;display:none;'"
         End If
-        Return sClass
+        Return sStyle
     End Function
 
     <WebMethod()>
@@ -245,13 +245,13 @@ Partial Class PharmacyStore_Default
         Return _StrReturn
     End Function
 
-    Protected Function TrimString(ByVal Val As Object) As String
-        If IsDBNull(Val) Then
+    Protected Function TrimString(ByVal value As Object) As String
+        If IsDBNull(value) Then
             Return ""
-        ElseIf Val.ToString().Trim().Length > 16 Then
-            Return Val.ToString().Substring(0, 16)
+        ElseIf value.ToString().Trim().Length > 16 Then
+            Return value.ToString().Substring(0, 16)
         Else
-            Return Val
+            Return value
         End If
     End Function
 
@@ -278,25 +278,25 @@ Partial Class PharmacyStore_Default
             End If
             _genFn.RunScript(Me, "$('#divLeftMenu').hide();")
             dt = objBLL.GetPurchaseOrderList(Session("StoreCounter"), selectedFromDate, selectedToDate, , , , hdnItemcode.Value.Trim())
-            Dim srt As String = ""
+            Dim strFilter As String = ""
 
             If radApproved.Checked = True Then
-                srt = srt + " POC_CANCEL='N' and POC_CLOSE='N' AND POC_REJECTED='N' and  PO_APPR_USR <> '' "
+                strFilter = strFilter + " POC_CANCEL='N' and POC_CLOSE='N' AND POC_REJECTED='N' and  PO_APPR_USR <> '' "
                 _genFn.RunScript(Me, "$('.Approved').addClass('SummaryActive');")
             ElseIf RadCanceledPO.Checked = True Then
-                srt = srt + " POC_CANCEL='Y' "
+                strFilter = strFilter + " POC_CANCEL='Y' "
                 _genFn.RunScript(Me, "$('.Canceled').addClass('SummaryActive');")
             ElseIf radClosedPo.Checked = True Then
-                srt = srt + " POC_CLOSE='Y'   and (POC_CLOSTYPE IS NULL OR POC_CLOSTYPE <> 'A') "
+                strFilter = strFilter + " POC_CLOSE='Y'   and (POC_CLOSTYPE IS NULL OR POC_CLOSTYPE <> 'A') "
                 _genFn.RunScript(Me, "$('.ClosePo').addClass('SummaryActive');")
             ElseIf radExpiredPo.Checked = True Then
-                srt = srt + " POC_CLOSE='Y' and POC_CLOSTYPE ='A'  "
+                strFilter = strFilter + " POC_CLOSE='Y' and POC_CLOSTYPE ='A'  "
                 _genFn.RunScript(Me, "$('.ExpiredPo').addClass('SummaryActive');")
             ElseIf radTobeApprove.Checked = True Then
-                srt = srt + " POC_CANCEL='N' and POC_CLOSE='N' AND POC_REJECTED='N' and  PO_APPR_USR is null "
+                strFilter = strFilter + " POC_CANCEL='N' and POC_CLOSE='N' AND POC_REJECTED='N' and  PO_APPR_USR is null "
                 _genFn.RunScript(Me, "$('.ToBeApprove').addClass('SummaryActive');")
             ElseIf radRejectededPo.Checked = True Then
-                srt = srt + " POC_CANCEL='N' and POC_CLOSE='N' AND POC_REJECTED='Y' and  PO_APPR_USR <> '' "
+                strFilter = strFilter + " POC_CANCEL='N' and POC_CLOSE='N' AND POC_REJECTED='Y' and  PO_APPR_USR <> '' "
                 _genFn.RunScript(Me, "$('.RejectPo').addClass('SummaryActive');")
             Else
                 _genFn.RunScript(Me, "$('.Total').addClass('SummaryActive');")
@@ -317,7 +317,7 @@ Partial Class PharmacyStore_Default
             Else
                 hdnPOAmmend.Value = "N"
             End If
-            rptPurchaseList.DataSource = dt.Select(srt, "POD_DATE desc,PO_NO desc")
+            rptPurchaseList.DataSource = dt.Select(strFilter, "POD_DATE desc,PO_NO desc")
             rptPurchaseList.DataBind()
             divApprovedPO.InnerText = dt.Select("POC_CANCEL='N' and POC_CLOSE='N' AND POC_REJECTED='N' and  PO_APPR_USR <> ''").Count
             DivToBeApprove.InnerText = dt.Select("POC_CANCEL='N' and POC_CLOSE='N' AND POC_REJECTED='N' and  PO_APPR_USR is null").Count
@@ -361,9 +361,9 @@ Partial Class PharmacyStore_Default
 
     End Sub
     Private Sub EditDelRights()
-        Dim objBLL As New UserProfileDAL
-        Dim objCore As UserRightsDto = objBLL.GetUserRightsByUniqueid(Session("UserCode"), "PS", "PURCHASEORDER", Session("HoCode"))
-        If objCore.Add = True Then
+        Dim objUserProfileDAL As New UserProfileDAL
+        Dim objRights As UserRightsDto = objUserProfileDAL.GetUserRightsByUniqueid(Session("UserCode"), "PS", "PURCHASEORDER", Session("HoCode"))
+        If objRights.Add = True Then
             btnNew.Visible = True
         Else
             btnNew.Visible = False
