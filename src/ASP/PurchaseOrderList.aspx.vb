@@ -89,8 +89,6 @@ Namespace ASP
             ctrl.TemplateControl = Me
             CType(ctrl, IAttributeAccessor).SetAttribute("type", "text")
             ctrl.ID = "txtCancelReason"
-            ' Every resource offset in this class is counted from position 0 of the shared string
-            ' resource that is set here, so this must run before the control tree is built.
             CType(ctrl, IAttributeAccessor).SetAttribute("style", "width: 63%;")
             ' The cancel reason is limited to 50 characters in the browser.
             ctrl.MaxLength = 50
@@ -576,7 +574,7 @@ Namespace ASP
             Dim Container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             ' The edit cell renders only when hdnPOEdit is "Y" at bind time. Its starting value is
             ' empty, so the edit buttons are absent unless the right is set before DataBind.
-            target.Visible = CBool(IIf(hdnPOEdit.Value = "Y", True, False))
+            target.Visible = (hdnPOEdit.Value = "Y")
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
@@ -618,7 +616,7 @@ Namespace ASP
             Dim target As HtmlGenericControl = CType(sender, HtmlGenericControl)
             Dim Container As RepeaterItem = CType(target.BindingContainer, RepeaterItem)
             ' The amend span is controlled the same way by hdnPOAmmend, which also starts empty.
-            target.Visible = CBool(IIf(hdnPOAmmend.Value = "Y", True, False))
+            target.Visible = (hdnPOAmmend.Value = "Y")
         End Sub
 
         <System.Diagnostics.DebuggerNonUserCode()>
@@ -786,7 +784,7 @@ Namespace ASP
             radApproved = ctrl
             ctrl.TemplateControl = Me
             ctrl.ApplyStyleSheetSkin(Me)
-            ' All six radios share the group "Summery", so only one status filter is checked at a
+            ' All seven radios share the group "Summery", so only one status filter is checked at a
             ' time. radTotal starts checked, so the first view is the full list.
             ctrl.GroupName = "Summery"
             ctrl.ID = "radApproved"
@@ -1194,6 +1192,8 @@ Namespace ASP
         <System.Diagnostics.DebuggerNonUserCode()>
         Protected Overrides Sub FrameworkInitialize()
             MyBase.FrameworkInitialize()
+            ' Every resource offset in this class is counted from position 0 of the shared string
+            ' resource that is set here, so this must run before the control tree is built.
             Me.SetStringResourcePointer(__stringResource, 0)
             Me.__BuildControlTree(Me)
             Me.AddWrappedFileDependencies(__fileDependencies)
