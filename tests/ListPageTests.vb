@@ -2,13 +2,16 @@ Imports System.Net
 Imports System.Text.RegularExpressions
 Imports Xunit
 
-''' <summary>The list page in its host, used as a browser would (jobs J0 to J5), and its row rules.</summary>
+''' <summary>
+''' The list page in its host, used as a browser would: sign-in, opening, searching, the tiles,
+''' the counter choice, and its row rules.
+''' </summary>
 Public Class ListPageTests
     Private Const Today7 As String = "PO/SC1/0008,PO/SC1/0006,PO/SC1/0005,PO/SC1/0004,PO/SC1/0003,PO/SC1/0002,PO/SC1/0001"
     Private Shared ReadOnly Today As DateTime = DateTime.Today
 
     <Fact>
-    Public Sub J0_WithoutASessionTheListLeadsToSignInWhereOnlyAKnownCodeSignsIn()
+    Public Sub WithoutASessionTheListLeadsToSignInWhereOnlyAKnownCodeSignsIn()
         Dim page As New PageClient
         Dim response = page.Get(PageClient.ListPath)
         Assert.Equal(HttpStatusCode.Found, response.StatusCode)
@@ -22,7 +25,7 @@ Public Class ListPageTests
     End Sub
 
     <Fact>
-    Public Sub J1_OpeningShowsTodaysOrdersOfTheCounterNewestFirstWithTheirCounts()
+    Public Sub OpeningShowsTodaysOrdersOfTheCounterNewestFirstWithTheirCounts()
         Dim page = PageClient.SignedIn("ANITA")
         Dim todayText As String = Today.ToString("dd/MM/yyyy")
         Assert.Matches("_txtFrmDate""[^>]*value=""" & todayText & """", page.Html)
@@ -35,7 +38,7 @@ Public Class ListPageTests
     End Sub
 
     <Fact>
-    Public Sub J1_AddNewAndTheReasonBoxFollowTheUserAndTheHospital()
+    Public Sub AddNewAndTheReasonBoxFollowTheUserAndTheHospital()
         Dim bimal = PageClient.SignedIn("BIMAL")
         Assert.DoesNotContain("_btnNew""", bimal.Html)
         Dim carla = PageClient.SignedIn("CARLA")
@@ -45,7 +48,7 @@ Public Class ListPageTests
     End Sub
 
     <Fact>
-    Public Sub J2_SearchCoversTheRangeAndFromAfterToWarnsWithNoRows()
+    Public Sub SearchCoversTheRangeAndFromAfterToWarnsWithNoRows()
         Dim page = PageClient.SignedIn("ANITA")
         page.Search(Today.AddDays(-40), Today)
         Assert.Equal(Today7 & ",PO/SC1/0009,PO/SC1/0010,PO/SC1/0007", page.Rows())
@@ -56,7 +59,7 @@ Public Class ListPageTests
     End Sub
 
     <Fact>
-    Public Sub J3_AnItemCodeKeepsTheOrdersWithThatItemAndAnEmptyOneListsAll()
+    Public Sub AnItemCodeKeepsTheOrdersWithThatItemAndAnEmptyOneListsAll()
         Dim page = PageClient.SignedIn("ANITA")
         page.Search(Today.AddDays(-40), Today, itemCode:="ITM003")
         Assert.Equal("PO/SC1/0004,PO/SC1/0009", page.Rows())
@@ -66,7 +69,7 @@ Public Class ListPageTests
     End Sub
 
     <Fact>
-    Public Sub J4_EachTileListsItsOrdersAsManyAsItsCountAndIsMarkedActive()
+    Public Sub EachTileListsItsOrdersAsManyAsItsCountAndIsMarkedActive()
         Dim page = PageClient.SignedIn("ANITA")
         Dim tiles = {"radApproved", "radTobeApprove", "radRejectededPo", "radClosedPo", "radExpiredPo", "RadCanceledPO", "radTotal"}
         Dim classes = {"Approved", "ToBeApprove", "RejectPo", "ClosePo", "ExpiredPo", "Canceled", "Total"}
@@ -83,7 +86,7 @@ Public Class ListPageTests
     End Sub
 
     <Fact>
-    Public Sub J5_ChoosingAnotherCounterReloadsTheListForIt()
+    Public Sub ChoosingAnotherCounterReloadsTheListForIt()
         Dim page = PageClient.SignedIn("ANITA")
         page.PostBack("", "ctl00$ddlStoreCounter", "SC2", PageClient.Content & "btnCounterChange", "SC2")
         Assert.Equal("PO/SC2/0003,PO/SC2/0001", page.Rows())

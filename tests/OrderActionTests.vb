@@ -1,6 +1,6 @@
 Imports Xunit
 
-''' <summary>Cancelling (J6) and mailing (J7) an order from the list in its host.</summary>
+''' <summary>Cancelling and mailing an order from the list in its host.</summary>
 Public Class OrderActionTests
 
     Private Shared Function CancelJson(ByVal slno As String, ByVal poNo As String) As String
@@ -9,7 +9,7 @@ Public Class OrderActionTests
     End Function
 
     <Fact>
-    Public Sub J6_ConfirmCancelCancelsAnOpenOrderThatTheListThenShowsCancelled()
+    Public Sub ConfirmCancelCancelsAnOpenOrderThatTheListThenShowsCancelled()
         Dim page = PageClient.SignedIn("CARLA")
         Assert.Equal("S", page.CallMethod("ConfirmCancel", CancelJson("14", "PO/SC3/0001")))
         page.Open()
@@ -18,13 +18,13 @@ Public Class OrderActionTests
     End Sub
 
     <Fact>
-    Public Sub J6_ConfirmCancelRefusesACancelledOrderAndAnswersEWithoutASession()
+    Public Sub ConfirmCancelRefusesACancelledOrderAndAnswersEWithoutASession()
         Assert.Equal("F", PageClient.SignedIn("CARLA").CallMethod("ConfirmCancel", CancelJson("13", "PO/SC2/0003")))
         Assert.Equal("E", New PageClient().CallMethod("ConfirmCancel", CancelJson("11", "PO/SC2/0001")))
     End Sub
 
     <Fact>
-    Public Sub J7_SendSavesTheMailBodyThatGetMailBodyReturnsToASignedInUserAndTheRowShowsItSent()
+    Public Sub SendSavesTheMailBodyThatGetMailBodyReturnsToASignedInUserAndTheRowShowsItSent()
         Dim page = PageClient.SignedIn("ANITA")
         page.Search(DateTime.Today.AddDays(-1), DateTime.Today)
         Assert.Equal("", page.CallMethod("GetMailBody", "{""poSlno"":""9""}"))
